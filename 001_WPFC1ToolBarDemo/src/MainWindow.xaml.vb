@@ -5,6 +5,7 @@ Class MainWindow
     Dim mCounter As Integer
 
     Private Sub AddRibbonItem(sender As Object, e As RoutedEventArgs)
+        CType(sender.Parent, C1RibbonGroup).Items.Add(NewButton(AddressOf ButtonClick))
     End Sub
 
     Private Sub AddC1ToolStripItem(sender As Object, e As RoutedEventArgs)
@@ -16,7 +17,7 @@ Class MainWindow
     End Sub
 
     Private Function NewButton(varAction As RoutedEventHandler) As C1ButtonTool
-        ' Both strips share one counter, so numbers never repeat across them.
+        ' The ribbon and both strips share one counter, so numbers never repeat across them.
         mCounter += 1
         Dim btn As New C1ButtonTool
         btn.IconTemplate = C1.WPF.Core.C1IconTemplate.Gear
