@@ -74,6 +74,7 @@ Partial Public Class MainWindow
 #Region " Resize Dock Tab Controls to fit tab panel "
 
     Private Sub ResizeDockControls()
+        ResizeDockControls(C1DockControl1)
     End Sub
 
     Private Sub ResizeDockControls(varDockControl As C1DockControl, Optional varTabStripHieght As Double = Double.NaN, Optional varHeadingHeight As Double = Double.NaN)
@@ -193,33 +194,50 @@ Partial Public Class MainWindow
 #Region " Bitmap conversion "
 
     Public Function GetBitmapImage(ByVal varFileName As String) As System.Drawing.Image
-
+        Return System.Drawing.Image.FromFile(varFileName)
     End Function
 
     Public Shared Function BitMapSource(ByVal varBitMap As System.Drawing.Bitmap) As System.Windows.Media.Imaging.BitmapSource
-
+        Using varStream As New IO.MemoryStream
+            varBitMap.Save(varStream, System.Drawing.Imaging.ImageFormat.Png)
+            varStream.Position = 0
+            Return BitmapFrame.Create(varStream, BitmapCreateOptions.None, BitmapCacheOption.OnLoad)
+        End Using
     End Function
 
 #End Region
 
 #Region " Add Dynamic Items to Docking control using C1Command"
 
+    ' Counted on its own, as AddPanelControl counts its own.
+    Private AddRibbonItemCount As Integer
     Private Sub AddRibbonItem(sender As Object, e As RoutedEventArgs)
+        AddRibbonItemCount += 1
+        Dim varName = "RibbonItem_" + AddRibbonItemCount.ToString("00")
+        Dim varLabel = "Ribbon Item " + AddRibbonItemCount.ToString("00")
 
+        CType(sender.Parent, RibbonGroup).Items.Add(NewButton(varName, varLabel, AddressOf ButtonClick))
     End Sub
 
     Private Sub AddTabRightItem(sender As Object, e As RoutedEventArgs)
-
+        AddTabItem(C1DockTabControlRight, "Right")
     End Sub
 
     Private Sub AddTabMainItem(sender As Object, e As RoutedEventArgs)
-
-
+        AddTabItem(C1DockTabControlMain, "Main")
     End Sub
 
     Private Sub AddTabLeftItem(sender As Object, e As RoutedEventArgs)
+        AddTabItem(C1DockTabControlLeft, "Left")
+    End Sub
 
+    ' Named and headed as the XAML's tabs, with the next number in that tab control: C1DockTabLeft03, "Left 03".
+    Private Sub AddTabItem(varDockTabControl As C1DockTabControl, varSide As String)
+        Dim varNumber = (varDockTabControl.Items.Count + 1).ToString("00")
+        Dim varItem As New C1DockTabItem With {.Name = "C1DockTab" + varSide + varNumber, .Header = varSide + " " + varNumber, .Content = New StackPanel}
 
+        varDockTabControl.Items.Add(varItem)
+        varDockTabControl.SelectedItem = varItem
     End Sub
 
 #End Region
