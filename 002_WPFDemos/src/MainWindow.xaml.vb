@@ -25,7 +25,7 @@ Partial Public Class MainWindow
         ' Parameterless lambdas are relaxed to RoutedEventHandler; the sender and event arguments
         ' are ignored.
         AddC1ToolStripItem("SaveLayout", "Save Layout...", Sub() SaveLayout(), C1IconTemplate.Copy)
-        AddC1ToolStripItem("LaodLayout", "Load Layout...", Sub() LoadLayout(), C1IconTemplate.Paste)
+        AddC1ToolStripItem("LoadLayout", "Load Layout...", Sub() LoadLayout(), C1IconTemplate.Paste)
 
         AddC1ToolStripItem("ResizeDockTabControls", "ResizeDockTabControls", Sub() ResizeDockControls(), C1IconTemplate.Asterisk)
 
@@ -77,29 +77,29 @@ Partial Public Class MainWindow
         ResizeDockControls(C1DockControl1)
     End Sub
 
-    Private Sub ResizeDockControls(varDockControl As C1DockControl, Optional varTabStripHieght As Double = Double.NaN, Optional varHeadingHeight As Double = Double.NaN)
+    Private Sub ResizeDockControls(varDockControl As C1DockControl, Optional varTabStripHeight As Double = Double.NaN, Optional varHeadingHeight As Double = Double.NaN)
 
         For Each varDockTabControl In varDockControl.NestedItems
             ' Exact type match, so classes derived from C1DockTabControl are skipped.
             If varDockTabControl.GetType() = GetType(C1DockTabControl) Then
-                RezizeDockTabControl(varDockTabControl, varTabStripHieght, varHeadingHeight)
+                ResizeDockTabControl(varDockTabControl, varTabStripHeight, varHeadingHeight)
             End If
         Next
 
     End Sub
 
-    Private Sub RezizeDockTabControl(varDockTabControl As C1DockTabControl, Optional varTabStripHieght As Double = Double.NaN, Optional varHeadingHeight As Double = Double.NaN)
+    Private Sub ResizeDockTabControl(varDockTabControl As C1DockTabControl, Optional varTabStripHeight As Double = Double.NaN, Optional varHeadingHeight As Double = Double.NaN)
 
         varDockTabControl.TabItemShape = C1TabItemShape.Trapezoid
         ' Template part names must match the applied template; if FindName returns Nothing, the
         ' next property set throws.
         Dim varTabPanel = CType(varDockTabControl.Template.FindName("TabPanel", varDockTabControl), C1TabPanel)
         ' A NaN height, the default, leaves WPF to size the element automatically.
-        varTabPanel.Height = varTabStripHieght
+        varTabPanel.Height = varTabStripHeight
 
         For Each varItem As C1TabItem In varTabPanel.Children
             Dim varCP As ContentPresenter = CType(varItem.Template.FindName("DockTabItemContent", varItem), ContentPresenter)
-            varCP.Height = varTabStripHieght
+            varCP.Height = varTabStripHeight
             varCP.VerticalAlignment = VerticalAlignment.Stretch
             varCP.Width = Double.NaN
         Next
