@@ -14,7 +14,6 @@ Public Class Application
     ''' shown.
     ''' </summary>
     Private Sub Application_DispatcherUnhandledException(sender As Object, e As DispatcherUnhandledExceptionEventArgs) Handles Me.DispatcherUnhandledException
-        Dim message As String = e.Exception.StackTrace
         ' dependencies on Microsoft.VisualBasic added for using MsgBox()
         MsgBox("Unhandled Exception.")
 
