@@ -92,7 +92,7 @@ Public Class C1DockControl
     ''' order (the kept objects themselves with preserveTabItems) and the selected tabs. Templates are applied
     ''' before it returns.
     ''' </summary>
-    Public Function Load(elem As XElement, preserveTabItems As Boolean) As C1DockSettings
+    Public Sub Load(elem As XElement, preserveTabItems As Boolean)
         For Each part In NestedItems
             Dim element = elem.Descendants(part.GetType().Name).FirstOrDefault(Function(e) e.@Name = part.Name)
             If element Is Nothing Then Continue For
@@ -109,8 +109,7 @@ Public Class C1DockControl
             tabControl.SelectedIndex = CInt(element.@SelectedIndex)
         Next
         UpdateLayout()
-        Return New C1DockSettings With {.Root = elem}
-    End Function
+    End Sub
 End Class
 
 ''' <summary>
